@@ -98,7 +98,7 @@ Public Module ModuleLicence
                 values("hardwareID") = hardwareID.Trim()
                 values("appName") = appName.Trim().ToLower()
 
-                Dim responseBytes As Byte() = client.UploadValues("https://spintarget.example/API/generate_license.php", "POST", values)
+                Dim responseBytes As Byte() = client.UploadValues(My.Settings.serveurLicence & "generate_license.php", "POST", values)
 
                 Dim responseString As String = Encoding.UTF8.GetString(responseBytes)
                 Dim json As JObject = JObject.Parse(responseString)
@@ -156,7 +156,7 @@ Public Module ModuleLicence
                 parameters.Add("licence", verification)
                 parameters.Add("appName", appname)
 
-                Dim response As Byte() = client.UploadValues("https://spintarget.example/API/check_license.php", "POST", parameters)
+                Dim response As Byte() = client.UploadValues(My.Settings.serveurLicence & "check_license.php", "POST", parameters)
                 Dim json As JObject = CType(JsonConvert.DeserializeObject(Encoding.UTF8.GetString(response)), JObject)
 
                 If json("message").ToString() = "OK" Then
