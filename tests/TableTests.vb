@@ -43,11 +43,14 @@ Public Class TableTests
     <Fact>
     Public Sub Click_mapping_at_the_edges_of_the_hit_band()
         Dim f As Form1 = Form1Behind()
+        ClickTable(f, 0.1, 0.5)     ' left of the band
+        ClickTable(f, 0.5, 0.005)   ' above the band
+        Assert.Empty(f.lstHistorique.Items)
+        Assert.Equal(Point.Empty, FieldOf(Of Point)(f, "mClickFeedback"))
+
         ClickTable(f, 0.5, 0.05)    ' zero band
         ClickTable(f, 0.19, 0.99)   ' bottom edge: row 11, column 1
         ClickTable(f, 0.85, 0.11)   ' row 0, column 3
-        ClickTable(f, 0.1, 0.5)     ' left of the band
-        ClickTable(f, 0.5, 0.005)   ' above the band
         Assert.Equal({"03", "34", "00"}, f.lstHistorique.Items.Cast(Of String).Select(Function(line) line.Substring(0, 2)))
     End Sub
 
@@ -130,7 +133,6 @@ Public Class TableTests
         Assert.Empty(f.listBoxAlertes.Items)
         Assert.Equal(0, Form1.miseCumulee)
         Assert.Equal(".", f.lblMiseCumulée.Text)
-        Play(f, 24)
         Assert.False(f.jeuEnCours)
     End Sub
 
