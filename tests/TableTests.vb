@@ -59,6 +59,9 @@ Public Class TableTests
         Dim f As Form1 = Form1Behind()
         f.nrcMaxNumeros.Value = 12
 
+        Play(f, 5)    ' a 5 has no trigger numbers
+        Assert.Empty(Listed(f))
+
         Play(f, 12)
         Assert.Equal({4, 21, 36}, Listed(f))
         Assert.False(f.jeuEnCours)

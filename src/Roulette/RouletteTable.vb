@@ -33,7 +33,7 @@ Friend Module RouletteTable
                 _currentSlots = {0, 7}
 
             Case 5
-                _currentSlots = New Integer(0) {}
+                _currentSlots = New Integer() {}
 
             Case 6
                 _currentSlots = {1, 9}

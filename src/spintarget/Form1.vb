@@ -344,6 +344,9 @@ Public Class Form1
 
             If dlg.ShowDialog() <> DialogResult.OK Then Return
 
+            ' Pas de second parcours ni de clic sur le tapis pendant les pauses du parcours
+            btnChargerFichier.Enabled = False
+            PicTapis.Enabled = False
             Try
                 Dim content As String = File.ReadAllText(dlg.FileName)
 
@@ -383,6 +386,9 @@ Public Class Form1
                 )
             Catch ex As Exception
                 MessageBox.Show("Erreur lors du chargement : " & ex.Message, "Erreur", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Finally
+                btnChargerFichier.Enabled = True
+                PicTapis.Enabled = True
             End Try
         End Using
 
