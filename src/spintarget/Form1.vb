@@ -190,17 +190,15 @@ Public Class Form1
                 e.Graphics.DrawRectangle(pen, New Rectangle(carreX, carreY, carreW, carreH))
             End Using
 
-            ' Cercle Or
-            Dim radius As Integer = 35
-            ' The 35-pixel box is centred on the click point, so the disc is 35 pixels across, not
-            ' 70.
-            Dim circleRect As New Rectangle(mClickFeedback.X - radius \ 2, mClickFeedback.Y - radius \ 2, radius, radius)
+            ' Cercle Or, centré sur le point cliqué
+            Dim diametre As Integer = 35
+            Dim circleRect As New Rectangle(mClickFeedback.X - diametre \ 2, mClickFeedback.Y - diametre \ 2, diametre, diametre)
 
-            Using brushCyan As New SolidBrush(Color.FromArgb(200, 212, 175, 55))
-                e.Graphics.FillEllipse(brushCyan, circleRect)
+            Using brushOr As New SolidBrush(Color.FromArgb(200, 212, 175, 55))
+                e.Graphics.FillEllipse(brushOr, circleRect)
             End Using
-            Using penCyan As New Pen(Color.White, 2)
-                e.Graphics.DrawEllipse(penCyan, circleRect)
+            Using penBlanc As New Pen(Color.White, 2)
+                e.Graphics.DrawEllipse(penBlanc, circleRect)
             End Using
         End If
     End Sub
