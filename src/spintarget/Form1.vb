@@ -211,7 +211,7 @@ Public Class Form1
         Dim h As Double = PicTapis.ClientSize.Height
 
 
-        '—— A) Feedback visuel (carré + disque doré)
+        ' Feedback visuel (carré + disque doré)
         ' Calcul relatif du clic (0 → 1)
         Dim relX As Double = e.X / w
         Dim relY As Double = e.Y / h
@@ -348,15 +348,15 @@ Public Class Form1
             Try
                 Dim content As String = File.ReadAllText(dlg.FileName)
 
-                ' 2) Split sur ; , espaces ou retours ligne
+                ' Split sur ; , espaces ou retours ligne
                 Dim separators As Char() = {Chr(13), Chr(10), ","c, ";"c, " "c}
                 ' RemoveEmptyEntries drops runs of separators. For example, "1,,2" followed by CR
                 ' LF and "3" yields 1, 2 and 3. Tokens that fail to parse are skipped and not
                 ' counted.
                 Dim tokens As String() = content.Split(separators, StringSplitOptions.RemoveEmptyEntries)
-                Dim compteurNumerosForm1 As Integer = 0
+                Dim compteurNumeros As Integer = 0
 
-                ' 3) Boucle sur les numéros
+                ' Boucle sur les numéros
                 For Each tok As String In tokens
 
                     Dim n As Integer
@@ -366,7 +366,7 @@ Public Class Form1
                         lastNumSorti = n
                         declencheurs_numeros(n)
                         Application.DoEvents()
-                        compteurNumerosForm1 += 1
+                        compteurNumeros += 1
                         ' Awaiting rather than sleeping keeps the window responsive between
                         ' replayed spins. tempo is read on each pass, so a change in nrcTempo
                         ' applies from the next number.
@@ -374,10 +374,10 @@ Public Class Form1
                     End If
                 Next
 
-                ' 4) Fin
+                ' Fin
 
                 MessageBox.Show(
-                    $"Fin du parcours. Vous avez joué sur {compteurNumerosForm1} numéros.",
+                    $"Fin du parcours. Vous avez joué sur {compteurNumeros} numéros.",
                     "Information",
                     MessageBoxButtons.OK,
                     MessageBoxIcon.Information
