@@ -74,7 +74,7 @@ Public Class Form1
 
         Me.CenterToScreen()
 
-        lblnotification.Font = New System.Drawing.Font("Arial Black", 10, FontStyle.Bold Or FontStyle.Regular)
+        lblnotification.Font = New System.Drawing.Font("Arial Black", 10, FontStyle.Bold)
         lblnotification.Text = String.Empty
     End Sub
     Private Sub declencheurs_numeros(num As Integer)
