@@ -149,22 +149,22 @@ Friend Module RouletteTable
         Return False
     End Function
 
-    Public Function ComputeNextBet(miseBase As Integer, nbchipparChance As Integer, nbChipparMiseBase As Integer, nbRouleCount As Integer) As Integer
+    Public Function ComputeNextBet(miseBase As Integer, nbchipparChance As Integer, miseDejaCumulee As Integer, gainPlein As Integer) As Integer
 
         Dim miseIncrement As Integer = miseBase ' Mise initiale = 1
         Dim calculMiseCouverture As Integer
 
-        While (miseBase * nbchipparChance + nbChipparMiseBase) / (miseBase * nbRouleCount) >= 0.99999
+        While (miseBase * nbchipparChance + miseDejaCumulee) / (miseBase * gainPlein) >= 0.99999
             miseBase = miseBase + miseIncrement 'Mise courante / total chip
         End While
 
         _currentBet = miseBase
 
-        calculMiseCouverture = _currentBet * nbRouleCount - nbChipparMiseBase - (nbchipparChance * _currentBet)
+        calculMiseCouverture = _currentBet * gainPlein - miseDejaCumulee - (nbchipparChance * _currentBet)
 
         While calculMiseCouverture < 1
             _currentBet = _currentBet + miseIncrement ' Mise initiale = 1
-            calculMiseCouverture = _currentBet * nbRouleCount - nbChipparMiseBase - (nbchipparChance * _currentBet)
+            calculMiseCouverture = _currentBet * gainPlein - miseDejaCumulee - (nbchipparChance * _currentBet)
         End While
 
         Form1.miseCumulee = Form1.miseCumulee + _currentBet * nbchipparChance
